@@ -1,4 +1,4 @@
-Module Common
+Public Module Common
 
     Public Enum ServerTypes
         SQLCE = 0

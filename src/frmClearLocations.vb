@@ -120,7 +120,7 @@ Public Class frmClearLocations
                       "Clear ALL Locations") = MsgBoxResult.No Then Exit Sub
         End If
 
-        deletedCount = DeleteQuery(sql)
+        deletedCount = DeleteQuery(sql.Replace("*", "%"))
 
         ' A count of -1 shows no message, but the dialog still closes with OK.
         If deletedCount <> -1 Then

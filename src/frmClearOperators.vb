@@ -78,7 +78,7 @@ Public Class frmClearOperators
 
         End If
 
-        Dim nRows As Integer = DeleteQuery(SQL)
+        Dim nRows As Integer = DeleteQuery(SQL.Replace("*", "%"))
 
         ' When nRows is -1 there is no count to show, but the dialog still closes with OK below.
         If nRows <> -1 Then

@@ -108,7 +108,7 @@ Public Class frmClearRoutes
 
         End If
 
-        Dim nRows As Integer = DeleteQuery(SQL)
+        Dim nRows As Integer = DeleteQuery(SQL.Replace("*", "%"))
 
         ' When nRows is -1 no count is shown, but the dialog still closes with OK.
         If nRows <> -1 Then

@@ -75,7 +75,7 @@ Public Class frmClearTransactions
         DBStuff.LoadCombo(Me.cbAF2, "", "")
         DBStuff.LoadCombo(Me.cbAF3, "", "")
         DBStuff.LoadCombo(Me.cbAF4, "", "")
-        DBStuff.LoadCombo(Me.cbStatus, "Transactions", "")
+        DBStuff.LoadCombo(Me.cbStatus, "", "Transactions")
 
         ' From here on, CheckEntry runs for real, and the next line gives the OK button its first
         ' true state.
@@ -214,7 +214,7 @@ Public Class frmClearTransactions
             End If
         End If
 
-        nResult = DBStuff.DeleteQuery(SQLStr)
+        nResult = DBStuff.DeleteQuery(SQLStr.Replace("*", "%"))
 
         ' -1 skips the count message, but the dialog still closes with OK.
         If nResult <> -1 Then
