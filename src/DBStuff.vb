@@ -149,6 +149,30 @@ Module DBStuff
         Return Execute("UPDATE XLink SET OPID = @p1, Name = @p2, Team = @p3, SerialNo = @p4 WHERE [IDX] = @p0", IDX, OperatorID, Name, Team, SerialNo) = 1
     End Function
 
+    ''' <summary>
+    ''' Inserts a location under a new IDX, which is handed back to the caller.
+    ''' </summary>
+    Public Function AddLocation(ByRef IDX As String, ByVal LocationCode As String, ByVal Description As String, ByVal AF1 As String, ByVal AF2 As String, ByVal AF3 As String, ByVal AF4 As String) As Boolean
+        IDX = Guid.NewGuid.ToString
+        Return Execute("INSERT INTO Locations ([IDX],LocationCode,Description,AF1,AF2,AF3,AF4) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6)", IDX, LocationCode, Description, AF1, AF2, AF3, AF4) = 1
+    End Function
+
+    Public Function UpdateLocation(ByVal IDX As String, ByVal LocationCode As String, ByVal Description As String, ByVal AF1 As String, ByVal AF2 As String, ByVal AF3 As String, ByVal AF4 As String) As Boolean
+        Return Execute("UPDATE Locations SET LocationCode = @p1, Description = @p2, AF1 = @p3, AF2 = @p4, AF3 = @p5, AF4 = @p6 WHERE [IDX] = @p0", IDX, LocationCode, Description, AF1, AF2, AF3, AF4) = 1
+    End Function
+
+    ''' <summary>
+    ''' Inserts a status under a new IDX, which is handed back to the caller.
+    ''' </summary>
+    Public Function AddStatus(ByRef IDX As String, ByVal StatusCode As String, ByVal Description As String) As Boolean
+        IDX = Guid.NewGuid.ToString
+        Return Execute("INSERT INTO Status ([IDX],StatusCode,Description) VALUES (@p0,@p1,@p2)", IDX, StatusCode, Description) = 1
+    End Function
+
+    Public Function UpdateStatus(ByVal IDX As String, ByVal StatusCode As String, ByVal Description As String) As Boolean
+        Return Execute("UPDATE Status SET StatusCode = @p1, Description = @p2 WHERE [IDX] = @p0", IDX, StatusCode, Description) = 1
+    End Function
+
     Public Function RouteExists(ByVal RouteCode As String) As Boolean
         Return Query("SELECT RouteCode FROM Routes WHERE RouteCode = @p0", RouteCode).Rows.Count > 0
     End Function
