@@ -1,7 +1,7 @@
 ' Stand-in for CrystalDecisions.Windows.Forms (Crystal Reports, a report renderer, not to be had
 ' here): the report viewer control. It shows the report's text objects above a grid of the rows
 ' handed to the report; a text object that heads a column names that column. The zoom box scales
-' the grid; Zoom(1) and Zoom(2) fit the columns to the width.
+' the grid's text; Zoom(1) (page width) and Zoom(2) (whole page) show it at 100%.
 
 Namespace Windows.Forms
 
@@ -45,7 +45,7 @@ Namespace Windows.Forms
             Padding = New Padding(4)
             Controls.Add(grid)
             Controls.Add(texts)
-            Controls.Add(New ToolStrip(New ToolStripItem() {New ToolStripLabel("Zoom"), zoomBox}))
+            Controls.Add(New ToolStrip(New ToolStripItem() {zoomBox}))
         End Sub
 
         ''' <summary>The report to show (a ReportDocument).</summary>
@@ -82,7 +82,6 @@ Namespace Windows.Forms
             _zoom = zoomLevel
             Dim percent As Integer = If(zoomLevel <= 2, 100, zoomLevel)
             grid.Font = New Font(Font.FontFamily, Font.Size * percent / 100)
-            grid.AutoSizeColumnsMode = If(zoomLevel <= 2, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.AllCells)
             If Array.IndexOf(zoomLevels, zoomLevel) >= 0 Then zoomBox.SelectedIndex = Array.IndexOf(zoomLevels, zoomLevel)
             RaiseEvent ViewZoom(Me, New ZoomEventArgs(zoomLevel))
         End Sub
