@@ -231,6 +231,17 @@ Namespace System.Data.SqlServerCe
         ''' '2026-12-15  11:59:59 PM', becomes 'yyyy-MM-dd HH:mm:ss', as date-times are stored.
         ''' </summary>
         Friend Shared Function ToSqlite(ByVal sql As String) As String
+            ' SQL Server finds a bare ORDER BY name in the select list first, SQLite in the joined
+            ' tables: a name that the select list takes from one table (t.OPID) is qualified so.
+            Dim order As Match = Regex.Match(sql, "^\s*SELECT\s+(.*?)\s+FROM\s.*\sORDER\s+BY\s+(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If order.Success Then
+                Dim items As String = order.Groups(1).Value
+                sql = sql.Substring(0, order.Groups(2).Index) & Regex.Replace(order.Groups(2).Value, "(?<![\w.\]])\w+\b(?!\.)",
+                    Function(n)
+                        Dim q As Match = Regex.Match(items, "\b\w+\." & n.Value & "\b(?!\s+AS\b)", RegexOptions.IgnoreCase)
+                        Return If(q.Success, q.Value, n.Value)
+                    End Function)
+            End If
             Dim parts As String() = Regex.Split(sql, "('(?:[^']|'')*')")
             For i As Integer = 0 To parts.Length - 1
                 Dim p As String = parts(i)
