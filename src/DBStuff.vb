@@ -248,10 +248,11 @@ Module DBStuff
     End Sub
 
     ''' <summary>
-    ''' Lists "All" and then every route code.
+    ''' Lists "All" and then every route code, in the one column of the detail view.
     ''' </summary>
     Public Sub LoadListview(ByVal lv As ListView)
-        lv.Items.Clear()
+        lv.Clear()
+        lv.Columns.Add("Route Code", lv.ClientSize.Width - SystemInformation.VerticalScrollBarWidth)
         lv.Items.Add("All")
         For Each r As DataRow In Query("SELECT DISTINCT RouteCode FROM Routes ORDER BY RouteCode").Rows
             lv.Items.Add(r(0).ToString)
