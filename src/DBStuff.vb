@@ -200,13 +200,17 @@ Module DBStuff
     End Function
 
     ''' <summary>
+    ''' @p9 tells a manual entry from a scanned one.
+    ''' </summary>
+    Private Const InsertTransaction As String = "INSERT INTO Transactions ([IDX],Reference,OPID,SerialNo,LocationCode,StatusCode,StartDTS,FinishDTS,Elapsed,ManualEntry,ManualEdit) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,0)"
+
+    ''' <summary>
     ''' Inserts a manually entered transaction under a new IDX, handed back to the caller.
     ''' Date.MinValue stands for no date and is stored as NULL.
     ''' </summary>
     Public Function AddTransaction(ByRef IDX As String, ByVal Reference As String, ByVal OpID As String, ByVal SerialNo As String, ByVal LocationCode As String, ByVal StatusCode As String, ByVal StartDTS As Date, ByVal FinishDTS As Date, ByVal Elapsed As Integer) As Boolean
         IDX = Guid.NewGuid.ToString
-        Return Execute("INSERT INTO Transactions ([IDX],Reference,OPID,SerialNo,LocationCode,StatusCode,StartDTS,FinishDTS,Elapsed,ManualEntry,ManualEdit) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,1,0)",
-                       IDX, Reference, OpID, SerialNo, LocationCode, StatusCode, NoDate(StartDTS), NoDate(FinishDTS), Elapsed) = 1
+        Return Execute(InsertTransaction, IDX, Reference, OpID, SerialNo, LocationCode, StatusCode, NoDate(StartDTS), NoDate(FinishDTS), Elapsed, True) = 1
     End Function
 
     ''' <summary>
@@ -284,8 +288,7 @@ Module DBStuff
             For Each l As String In lines.Skip(1)
                 Dim f As String() = Split(l, "|")
                 If f.Length = 8 Then
-                    If Execute("INSERT INTO Transactions ([IDX],Reference,OPID,SerialNo,LocationCode,StatusCode,StartDTS,FinishDTS,Elapsed,ManualEntry,ManualEdit) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,0,0)",
-                               Guid.NewGuid.ToString, f(0), f(1), f(2), f(3), f(4), ScanDate(f(5)), ScanDate(f(6)), CInt(f(7))) <> 1 Then Return False
+                    If Execute(InsertTransaction, Guid.NewGuid.ToString, f(0), f(1), f(2), f(3), f(4), ScanDate(f(5)), ScanDate(f(6)), CInt(f(7)), False) <> 1 Then Return False
                     count += 1
                 End If
                 frm.pb1.Increment(1)
