@@ -200,7 +200,7 @@ Module DBStuff
     End Function
 
     ''' <summary>
-    ''' @p9 tells a manual entry from a scanned one.
+    ''' The insert of every transaction; @p9 (ManualEntry) is True for one keyed in by hand.
     ''' </summary>
     Private Const InsertTransaction As String = "INSERT INTO Transactions ([IDX],Reference,OPID,SerialNo,LocationCode,StatusCode,StartDTS,FinishDTS,Elapsed,ManualEntry,ManualEdit) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,0)"
 
