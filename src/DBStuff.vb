@@ -192,10 +192,10 @@ Module DBStuff
     End Function
 
     ''' <summary>
-    ''' Replaces the route's location rows with those of the grid.
+    ''' Replaces the rows of the route OldRouteCode with those of the grid, under RouteCode.
     ''' </summary>
-    Public Function UpdateRoute(ByVal RouteCode As String, ByVal Description As String, ByVal LocationCodes As DataGridView) As Boolean
-        If Execute("DELETE FROM Routes WHERE RouteCode = @p0", RouteCode) = -1 Then Return False
+    Public Function UpdateRoute(ByVal OldRouteCode As String, ByVal RouteCode As String, ByVal Description As String, ByVal LocationCodes As DataGridView) As Boolean
+        If Execute("DELETE FROM Routes WHERE RouteCode = @p0", OldRouteCode) = -1 Then Return False
         Return AddRoute(RouteCode, Description, LocationCodes)
     End Function
 
@@ -228,7 +228,7 @@ Module DBStuff
     ''' <summary>
     ''' Fills the combo with the distinct values of its column, found from its name (cbRef,
     ''' cbTeam, cbOPID, cbSerialNo, cbLocation, cbStatus, cbRoute, cbAF1 to cbAF4), read from Table
-    ''' or, when that is empty, from the table the column belongs to. Where narrows the rows.
+    ''' or, when that is empty, from the table the column belongs to.
     ''' </summary>
     Public Sub LoadCombo(ByVal cb As ComboBox, ByVal Where As String, ByVal Table As String)
         Dim column As String
@@ -244,7 +244,6 @@ Module DBStuff
             Case Else : column = cb.Name.Substring(2) : home = "Locations"
         End Select
         Dim sql As String = "SELECT DISTINCT " & column & " FROM " & IIf(Table = "", home, Table) & " WHERE " & column & " IS NOT NULL"
-        If Where <> "" Then sql &= " AND " & Where
         cb.Items.Clear()
         For Each r As DataRow In Query(sql & " ORDER BY " & column).Rows
             cb.Items.Add(r(0).ToString)

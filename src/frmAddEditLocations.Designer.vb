@@ -22,7 +22,6 @@ Partial Class frmAddEditLocations
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmAddEditLocations))
         Me.Label1 = New System.Windows.Forms.Label
         Me.tbLocationCode = New System.Windows.Forms.TextBox
         Me.Label2 = New System.Windows.Forms.Label
@@ -180,7 +179,6 @@ Partial Class frmAddEditLocations
         Me.Controls.Add(Me.tbLocationCode)
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmAddEditLocations"

@@ -61,7 +61,7 @@ Public Class frmClearLocations
             ' Empty or disabled boxes add no condition, and the conditions that remain are joined
             ' with AND.
             If .Enabled AndAlso .Text <> "" Then
-                ' Text containing "*" is compared with Like, and the text is passed on unchanged.
+                ' Text containing "*" is compared with Like, each "*" becoming "%" before the query.
                 ' Any other text uses "=".
                 fc = IIf(Not .Text.Contains("*"), "=", "Like")
                 If criteria <> "" Then criteria &= " AND "

@@ -22,7 +22,6 @@ Partial Class frmEditLocations
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmEditLocations))
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.btnDelete = New System.Windows.Forms.Button
         Me.Panel7 = New System.Windows.Forms.Panel
@@ -150,7 +149,6 @@ Partial Class frmEditLocations
         Me.ClientSize = New System.Drawing.Size(560, 378)
         Me.Controls.Add(Me.dgGrid)
         Me.Controls.Add(Me.Panel1)
-        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(568, 412)
         Me.Name = "frmEditLocations"

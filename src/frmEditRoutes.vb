@@ -138,7 +138,7 @@ Public Class frmEditRoutes
             form.Info.Description = dgrow.Cells("Description").Value.ToString
             form.Info.LocationCodes = Nothing
             If form.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
-            If UpdateRoute(form.Info.RouteCode, form.Info.Description, form.Info.LocationCodes) Then
+            If UpdateRoute(dgrow.Cells("Route Code").Value.ToString, form.Info.RouteCode, form.Info.Description, form.Info.LocationCodes) Then
                 PopulateGrid()
                 SelectRouteCode(form.Info.RouteCode)
             End If

@@ -1529,9 +1529,9 @@ Public Class frmReports
                         'Include any missing route/location for each server/location during the date range selected by the user
                         For Each Location As DataRow In dsLocations.Tables("Locations").Rows
                             'For each date in the required date range
-                            CalculateStartDate = dtpStart.Value
+                            CalculateStartDate = dtpStart.Value.Date
                             ' The loop runs once per calendar day, including the end day, while
-                            ' the running value (which keeps dtpStart's time of day) has not
+                            ' the running value (midnight of dtpStart's day, then of each next day) has not
                             ' passed dtpEnd.Value. Start Monday and end Wednesday of the same week
                             ' gives three passes, or fewer when weekends are excluded.
                             Do Until CalculateStartDate > dtpEnd.Value

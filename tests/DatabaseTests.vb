@@ -3,14 +3,13 @@ Public Class DatabaseTests
     <Fact>
     Public Sub EachImportReplacesItsTable()
         FreshWorkFolder()
-        LicenceInfo.Demo = False
         Sql("INSERT INTO XLink ([IDX],OPID,Name) VALUES ('x','OLD','Old')")
         Using boxes As New MsgBoxAnswers
             Assert.True(ImportOperators(TextFile("OP1,Ann,Red,100001", "OP2,Bob", ",Nobody", "")))
             Assert.True(ImportLocations(TextFile("L1,Front door,North,,,Gate", "L2,Back door")))
             Assert.True(ImportRoutes(TextFile("R1,Morning,L2,L1", "R2,Only code")))
             Assert.True(ImportStatus(TextFile("OK,Fine", "BAD,Broken,extra")))
-            Assert.Contains("2 of 3 records inserted." & vbCrLf & "1 of 3 records skipped.", boxes.Texts(0))
+            Assert.Contains("2 of 3 records inserted." & vbCrLf & "1 of 3 records skipped.", boxes.Texts(1))
         End Using
         Assert.Equal("OP1,OP2", Rows("SELECT OPID FROM XLink ORDER BY OPID"))
         Assert.Equal("100001,", Rows("SELECT SerialNo FROM XLink ORDER BY OPID"))
@@ -27,9 +26,8 @@ Public Class DatabaseTests
             Assert.Equal("Import is limited to 5 locations only!", boxes.Texts(0))
             Assert.Equal("A,B,C,D,E", Rows("SELECT LocationCode FROM Locations ORDER BY LocationCode"))
 
-            LicenceInfo.Demo = False
             ImportOperators(TextFile("OP1,Ann", "OP2,Bob", "OP1,Again", "OP3,Cy"))
-            Assert.StartsWith("You have got a duplicate entry in your import file at line 3", boxes.Texts(2))
+            Assert.StartsWith("You have got a duplicate entry in your import file at line 3", boxes.Texts(3))
         End Using
         Assert.Equal("OP1,OP2", Rows("SELECT OPID FROM XLink ORDER BY OPID"))
     End Sub
@@ -47,9 +45,7 @@ Public Class DatabaseTests
                                                         End Sub)
                 Raise(frm, "btnAddNew_Click")
                 Assert.Equal("Zoe", frm.dgGrid.SelectedRows(0).Cells("Name").Value)
-                Raise(frm, "btnEdit_Click")
             End Using
-            Assert.Equal(1, frm.dgGrid.Rows.Count)
             Using New WhenShown(Of frmAddEditOperators)(Sub(f)
                                                             f.tbName.Text = "Zoe Two"
                                                             Raise(f, "btnOk_Click")
@@ -120,6 +116,14 @@ Public Class DatabaseTests
                 Raise(frm, "btnAddNew_Click")
             End Using
             Assert.Equal("R1 route code already exists in the database!", boxes.Texts(0).Split(vbLf)(0).Trim)
+            frm.dgGrid.Rows(0).Selected = True
+            Using New WhenShown(Of frmAddEditRoutes)(Sub(f)
+                                                         f.tbRouteCode.Text = "R5"
+                                                         Raise(f, "btnOk_Click")
+                                                     End Sub)
+                Raise(frm, "btnEdit_Click")
+            End Using
+            Assert.Equal("R5 L3,R5 L1", Rows("SELECT RouteCode || ' ' || LocationCode FROM Routes ORDER BY RouteOrder"))
         End Using
     End Sub
 

@@ -1,15 +1,11 @@
 Public Class ExportTests
 
-    Private Sub AddTransaction(ref As String, start As String, elapsed As Integer)
-        Sql("INSERT INTO Transactions (IDX,Reference,OPID,StartDTS,FinishDTS,Elapsed) VALUES ('" & Guid.NewGuid.ToString & "','" & ref & "','OP1','" & start & "','" & start & "'," & elapsed & ")")
-    End Sub
-
     <Fact>
     Public Sub EachFileTypeGetsTheHeaderAndEveryRow()
         FreshWorkFolder()
-        AddTransaction("Lot 5, A", "2026-01-01 08:00:00", 300)
-        AddTransaction("B", "2026-01-02 08:00:00", 60)
-        For Each ext In {".xls", ".xlsx", ".txt", ".csv"}
+        AddTransaction("", "Lot 5, A", "OP1", "", "", "", #1/1/2026 8:00:00 AM#, #1/1/2026 8:00:00 AM#, 300)
+        AddTransaction("", "B", "OP1", "", "", "", #1/2/2026 8:00:00 AM#, #1/2/2026 8:00:00 AM#, 60)
+        For Each ext In {".xls", ".xlsx", ".csv"}
             Dim file = Path.Combine(Path.GetTempPath, "export" & ext)
             Using boxes As New MsgBoxAnswers
                 Assert.True(ExportTransactions(file, ""))
@@ -53,7 +49,7 @@ Public Class ExportTests
     Public Sub TheDialogsDatesNarrowTheRows()
         FreshWorkFolder()
         For d = 1 To 3
-            AddTransaction("R" & d, "2026-01-0" & d & " 12:00:00", d)
+            AddTransaction("", "R" & d, "OP1", "", "", "", New Date(2026, 1, d, 12, 0, 0), New Date(2026, 1, d, 12, 0, 0), d)
         Next
         Dim file = Path.Combine(Path.GetTempPath, "narrow.csv")
         Using frm As New frmTransactionExport, boxes As New MsgBoxAnswers

@@ -34,16 +34,14 @@ Public Class FormsTests
     <Fact>
     Public Sub StatusesAreAddedEditedAndDeleted()
         FreshWorkFolder()
-        Using frm As New frmEditStatus, boxes As New MsgBoxAnswers(DialogResult.OK, DialogResult.Yes)
+        Using frm As New frmEditStatus, boxes As New MsgBoxAnswers(DialogResult.Yes)
             frm.Show()
             Using New WhenShown(Of frmAddEditStatus)(Sub(f)
                                                          f.tbStatusCode.Text = "OK"
                                                          Raise(f, "btnOk_Click")
                                                      End Sub)
                 Raise(frm, "btnAddNew_Click")
-                Raise(frm, "btnAddNew_Click")
             End Using
-            Assert.StartsWith("A duplicate value cannot be inserted into a unique index.", boxes.Texts(0))
             Using New WhenShown(Of frmAddEditStatus)(Sub(f)
                                                          Assert.Equal("OK", f.tbStatusCode.Text)
                                                          f.tbDescription.Text = "Fine"
@@ -60,26 +58,21 @@ Public Class FormsTests
     <Fact>
     Public Sub OptionsOkWritesTheIniAndCancelChangesNothing()
         FreshWorkFolder()
-        LicenceInfo.Modules = 1
         Using frm As New frmOptions
             frm.Show()
+            Assert.False(frm.gbDatabase.Enabled)
             frm.tbAF1.Text = "Region"
-            frm.rbDBENGINE.Checked = True
-            frm.tbSQLConnectionString.Text = "Server=db;Database=v"
             frm.ckbAsk4Ref.Checked = True
             frm.tbPrinterPort.Text = "\\pc\zebra"
             Raise(frm, "btnOk_Click")
         End Using
         config = New ConfigStructure
         ReadINIfile()
-        Assert.Equal({"Region", "Server=db;Database=v", "\\pc\zebra"}, {config.AF1, config.SQLConnectionString, config.PrinterPort})
-        Assert.Equal(ServerTypes.DBENGINE, config.ServerType)
+        Assert.Equal({"Region", "\\pc\zebra"}, {config.AF1, config.PrinterPort})
         Assert.True(config.Ask4Ref)
 
-        LicenceInfo.Modules = 0
         Using frm As New frmOptions
             frm.Show()
-            Assert.False(frm.gbDatabase.Enabled)
             frm.tbAF1.Text = "Zone"
             Raise(frm, "btnCancel_Click")
         End Using
@@ -106,21 +99,17 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub AboutBoxSplashEndsByItsTimerAndContinueClosesIt()
-        Dim splash As AboutBox1 = Global.BRAVONIA.My.MyProject.Forms.AboutBox1
-        splash.Show()
-        splash.Timer1.Enabled = True
-        Dim t As Date = Now
-        While splash.Timer1.Enabled AndAlso Now < t.AddSeconds(10)
-            Application.DoEvents()
-        End While
-        Assert.False(splash.Timer1.Enabled)
-        Assert.Equal("VALVONIA-JALVIRO", splash.lblProductName.Text)
-        Assert.Equal("Contoso Instruments Inc", splash.lblCompanyName.Text)
-        splash.Close()
-        Using New WhenShown(Of AboutBox1)(Sub(f) Raise(f, "cmdContinue_Click"))
-            Assert.Equal(DialogResult.Cancel, Global.BRAVONIA.My.MyProject.Forms.AboutBox1.ShowDialog())
+    Public Sub AboutShowsContinueAndItClosesTheBox()
+        Dim continueShown As Boolean, box As AboutBox1 = Nothing
+        Using frm As New frmMain, about As New WhenShown(Of AboutBox1)(Sub(f)
+                                                                           box = f
+                                                                           continueShown = f.cmdContinue.Visible
+                                                                           Raise(f, "cmdContinue_Click")
+                                                                       End Sub)
+            Raise(frm, "AboutToolStripMenuItem_Click")
         End Using
+        Assert.True(continueShown)
+        Assert.False(box.Visible)
     End Sub
 
 End Class

@@ -62,8 +62,9 @@ Public Class ReportTests
             frm.cbReportType.SelectedIndex = RAW
             Assert.Equal("A-1 Ann,B-1 Ann", Shown(frm, "Reference", "Name"))
             frm.cbReportType.SelectedIndex = ATTENDANCE
-            frm.dtpStart.Value = #3/1/2024#
-            frm.dtpEnd.Value = #3/4/2024#
+            ' Each day counts whole, whatever time of day the pickers hold.
+            frm.dtpStart.Value = #3/1/2024 6:00:00 PM#
+            frm.dtpEnd.Value = #3/4/2024 9:00:00 AM#
             Assert.Equal(12, Shown(frm, "RouteCode", "LocationCode", "AutoInserted").Split(","c).Length)
             Assert.Empty(boxes.Texts)
         End Using

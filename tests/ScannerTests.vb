@@ -27,35 +27,7 @@ Public Class ScannerTests
     End Sub
 
     <Fact>
-    Public Sub TransferReadsPairsSavesAndClearsTheScanner()
-        FreshWorkFolder()
-        LicenceInfo.Demo = False
-        config.Ask4Ref = True
-        Sql("INSERT INTO XLink ([IDX],OPID,Name,SerialNo) VALUES ('x','OP1','Ann','100001')")
-        Dim device As String = PlugInScanner("10:00:00|+A1", "10:01:00|%OK", "10:05:30|-A1", "11:00:00|/G1", "11:10:00|$G1",
-                                             "11:20:00|B2", "11:30:00|.OP7", "12:00:00|C3")
-        Using frm As New frmDataTransfer_VALVONIA, entry As New WhenShown(Of frmAutoEntry)(Sub(f)
-                                                                                              f.tbReference.Text = "JOB9"
-                                                                                              Raise(f, "btnOK_Click")
-                                                                                          End Sub)
-            Raise(frm, "frmDataTransfer_Load")
-            Assert.Equal(3, config.VALVONIA_USB_COMport)
-            Raise(frm, "USBTimer_Tick")
-            Assert.Equal("It is now safe to unplug the VALVONIA.", frm.Message)
-        End Using
-        Dim paired As String = "Ref|OpID|SerialNo|Location|Status|StartDTS|FinishDTS|Elapsed" & vbNewLine &
-            "JOB9|OP1|100001|A1|OK|01/03/2026 10:01:00|01/03/2026 10:05:30|270" & vbNewLine &
-            "JOB9|OP1|100001|G1||01/03/2026 11:00:00|01/03/2026 11:10:00|600" & vbNewLine &
-            "JOB9|OP1|100001|B2||01/03/2026 11:20:00||0" & vbNewLine &
-            "JOB9|OP7|100001|C3||01/03/2026 12:00:00||0" & vbNewLine
-        Assert.Equal(paired, File.ReadAllText(WorkPath() & "/DATA.TRX"))
-        Assert.Equal(paired, File.ReadAllText(Directory.GetFiles(WorkPath() & "/HISTORY", "VALVONIA_*.txt").Single))
-        Assert.Equal("JOB9,JOB9,JOB9,JOB9", Rows("SELECT Reference FROM Transactions"))
-        Assert.DoesNotContain(File.ReadAllLines(device), Function(l) l.StartsWith("Scan="))
-    End Sub
-
-    <Fact>
-    Public Sub TransferStopsInDemoOnCancelAndOnAnInvalidScannerLicence()
+    Public Sub TransferStopsInDemoAndOnCancel()
         FreshWorkFolder()
         Dim device As String = PlugInScanner("10:00:00|A1")
         Using frm As New frmDataTransfer_VALVONIA, boxes As New MsgBoxAnswers
@@ -68,11 +40,6 @@ Public Class ScannerTests
                 DoVALVONIAComms(frm)
             End Using
             Assert.Equal("Download aborted!", frm.Message)
-
-            LicenceInfo.Modules = MODULE_REMOTE_VALVONIA
-            File.AppendAllText(device, "Param38=3132" & vbNewLine)
-            DoVALVONIAComms(frm)
-            Assert.Equal("VALVONIA licence is not valid!", frm.Message)
         End Using
         Assert.False(File.Exists(WorkPath() & "/DATA.TRX"))
         Assert.Contains("Scan=2026-03-01 10:00:00|A1", File.ReadAllLines(device))

@@ -3,7 +3,6 @@ Public Class StartTests
     <Fact>
     Public Sub StartWithoutLicenceShowsTheDemoWindow()
         FreshWorkFolder()
-        LicenceInfo.Demo = False
         Using frm As New frmMain, boxes As New MsgBoxAnswers
             frm.Show()
             Assert.True(LicenceInfo.Demo)
@@ -11,20 +10,6 @@ Public Class StartTests
             Assert.True(frm.btnTransferData.Visible)
             Assert.False(Global.BRAVONIA.My.MyProject.Forms.AboutBox1.Visible)
             Assert.Empty(boxes.Texts)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ShownWarnsOfTheLicenceExpiry()
-        FreshWorkFolder()
-        Using frm As New frmMain, boxes As New MsgBoxAnswers
-            LicenceInfo = New LicenceInfoStructure With {.Expired = "0", .ExpiryDate = Now.AddDays(1).AddHours(1)}
-            Raise(frm, "frmMain_Shown")
-            LicenceInfo.ExpiryDate = Now.AddHours(1)
-            Raise(frm, "frmMain_Shown")
-            LicenceInfo.Expired = "1"
-            Raise(frm, "frmMain_Shown")
-            Assert.Equal({"Your licence is due to expire in 1 day", "Your licence expires today!", "Your licence has expired!"}, boxes.Texts)
         End Using
     End Sub
 

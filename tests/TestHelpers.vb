@@ -74,13 +74,18 @@ Public Module TestHelpers
     End Sub
 
     ''' <summary>
-    ''' A clean work folder and default settings, as on a first start: no licence, so DEMO.
+    ''' A clean work folder and default settings, as on a first start. The program is started
+    ''' once, so its own licence read puts the tests behind the licence check: none, so DEMO.
     ''' </summary>
     Public Sub FreshWorkFolder()
+        If Not LicenceInfo.Demo Then
+            Using frm As New frmMain
+                frm.Show()
+            End Using
+        End If
         CloseDB()
         If Directory.Exists(WorkPath()) Then Directory.Delete(WorkPath(), True)
         config = New ConfigStructure
-        LicenceInfo = New LicenceInfoStructure With {.Demo = True}
     End Sub
 
     ''' <summary>Runs a statement on the database, as the program's own SQL does.</summary>

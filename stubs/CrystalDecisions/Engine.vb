@@ -47,15 +47,12 @@ Namespace CrystalReports.Engine
                     If key = "Table" Then
                         _database.Tables.Add(New Table(rest.Trim))
                     Else
-                        Dim section As New Section(key)
                         For Each item As String In rest.Split(","c)
                             If item.Trim = "" Then Continue For
                             Dim parts() As String = item.Split("="c)
-                            Dim obj As New TextObject(parts(0).Trim, If(parts.Length > 1, parts(1).Trim, Nothing))
-                            section.ReportObjects.Add(obj)
-                            _definition.ReportObjects.Add(obj)
+                            _definition.ReportObjects.Add(New TextObject(parts(0).Trim, If(parts.Length > 1, parts(1).Trim, Nothing)))
                         Next
-                        _definition.Sections.Add(section)
+                        _definition.Sections.Add(New Section)
                     End If
                 Loop
             End Using
@@ -118,12 +115,6 @@ Namespace CrystalReports.Engine
     End Class
 
     Public Class Section
-        Public ReadOnly Property Name() As String
-        Public ReadOnly Property ReportObjects() As New ReportObjects
-
-        Public Sub New(ByVal name As String)
-            Me.Name = name
-        End Sub
     End Class
 
     Public Class ReportObjects

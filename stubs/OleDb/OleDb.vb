@@ -12,17 +12,11 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Doubles As New HashSet(Of String)
         Private file As String
 
-        ''' <summary>Opens the workbook named by Data Source, or starts a new one.</summary>
+        ''' <summary>Starts a new workbook, written to the file named by Data Source on Close.</summary>
         Public Sub Open()
             Dim cs As New Common.DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
             file = cs("Data Source")
-            If IO.File.Exists(file) Then
-                Using s As IO.Stream = IO.File.OpenRead(file)
-                    Book = New NPOI.HSSF.UserModel.HSSFWorkbook(s)
-                End Using
-            Else
-                Book = New NPOI.HSSF.UserModel.HSSFWorkbook
-            End If
+            Book = New NPOI.HSSF.UserModel.HSSFWorkbook
         End Sub
 
         ''' <summary>Writes the workbook out.</summary>

@@ -295,11 +295,9 @@ Namespace System.Data.SqlServerCe
 
     Public Class SqlCeError
         Public ReadOnly Property NativeError As Integer
-        Public ReadOnly Property Message As String
 
-        Friend Sub New(ByVal nativeError As Integer, ByVal message As String)
+        Friend Sub New(ByVal nativeError As Integer)
             Me.NativeError = nativeError
-            Me.Message = message
         End Sub
     End Class
 
@@ -322,7 +320,7 @@ Namespace System.Data.SqlServerCe
 
         Friend Sub New(ByVal ex As SqliteException)
             MyBase.New(If(ex.ErrorCode = SQLiteErrorCode.Constraint AndAlso ex.Message.Contains("UNIQUE"), "A duplicate value cannot be inserted into a unique index. [ " & ex.Message & " ]", ex.Message), ex)
-            Errors = New SqlCeErrorCollection({New SqlCeError(If(Message.StartsWith("A duplicate"), 25016, CInt(ex.ErrorCode)), Message)})
+            Errors = New SqlCeErrorCollection({New SqlCeError(If(Message.StartsWith("A duplicate"), 25016, CInt(ex.ErrorCode)))})
         End Sub
     End Class
 
