@@ -50,6 +50,7 @@ Module Export
 
             ' Read in the data table
             If Not OpenDB() Then
+                Common.Hourglass(False)
                 ' Nothing converts to False for this Boolean result.
                 Return Nothing
             End If
@@ -115,8 +116,12 @@ Module Export
                     For Each dr In dta.Tables("Export").Rows
                         ' ProcessingAbort is reset before the loop and checked before each row. On
                         ' abort the function returns False, and rows already inserted stay in the
-                        ' file.
+                        ' file, which closing the connection writes.
                         If ProcessingAbort Then
+                            f.Close()
+                            cmd.Dispose()
+                            cn.Dispose()
+                            Common.Hourglass(False)
                             ExportTransactions = False
                             Exit Function
                         End If
@@ -200,6 +205,8 @@ Module Export
 
                         For Each dr In dta.Tables("Export").Rows
                             If ProcessingAbort Then
+                                f.Close()
+                                Common.Hourglass(False)
                                 ExportTransactions = False
                                 Exit Function
                             End If
@@ -263,17 +270,19 @@ Module Export
                     output = ""
                     For Each dr In dta.Tables("Export").Rows
                         If ProcessingAbort Then
+                            f_txt.Close()
+                            Common.Hourglass(False)
                             ExportTransactions = False
                             Exit Function
                         End If
                         ' Reference - handle case were field contains a comma
                         temp = dr("Reference").ToString
                         ' Only Reference is escaped. Embedded quotes are doubled, and the field is
-                        ' quoted and trimmed only when it contains a comma. For example, Lot 5,
-                        ' "A" becomes "Lot 5, ""A""". Every other field is written as-is.
+                        ' quoted and trimmed only when it contains a comma or a quote. For example,
+                        ' Lot 5, "A" becomes "Lot 5, ""A""". Every other field is written as-is.
                         temp = temp.Replace("""", """""")
-                        ' Need to enclose datain double quotes if it has commas inside it
-                        If InStr(temp, ",") > 0 Then
+                        ' Need to enclose datain double quotes if it has commas or quotes inside it
+                        If InStr(temp, ",") > 0 Or InStr(temp, """") > 0 Then
                             temp = """" & temp.Trim & """"
                         End If
 

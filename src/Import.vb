@@ -42,16 +42,16 @@ Module Import
             Return False
         End If
 
-        ' Existing rows are removed before the file is read, so the import replaces rather than
-        ' merges. Rows inserted before a stop stay in the table.
-        If Not ClearTable("Xlink") Then
-            Return False
-        End If
-
         Try
             ' Text is decoded with Encoding.Default, which is the system ANSI code page under the
             ' .NET Framework.
             Content = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
+            ' Existing rows are removed once the file has been read, so the import replaces rather
+            ' than merges and an unreadable file leaves them in place. Rows inserted before a stop
+            ' stay in the table.
+            If Not ClearTable("Xlink") Then
+                Return False
+            End If
             ' Removing carriage returns first lets CRLF and LF files split the same way. A
             ' trailing newline yields a final empty line, which the loop does not count.
             s = Split(Content.Replace(vbCr, ""), vbLf)
@@ -129,15 +129,15 @@ Module Import
                             Try
                                 Select Case config.ServerType
                                     Case Common.ServerTypes.SQLCE
-                                        Dim cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
-                                        AddParameters(cm, Values)
-                                        cm.ExecuteNonQuery()
-                                        cm.Dispose()
+                                        Using cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
+                                            AddParameters(cm, Values)
+                                            cm.ExecuteNonQuery()
+                                        End Using
                                     Case Common.ServerTypes.DBENGINE
-                                        Dim cm As New SqlCommand(Q, DBStuff.cn_SQL)
-                                        AddParameters(cm, Values)
-                                        cm.ExecuteNonQuery()
-                                        cm.Dispose()
+                                        Using cm As New SqlCommand(Q, DBStuff.cn_SQL)
+                                            AddParameters(cm, Values)
+                                            cm.ExecuteNonQuery()
+                                        End Using
                                 End Select
                                 added += 1
                             Catch ex As SqlCeException
@@ -162,7 +162,7 @@ Module Import
                             Catch ex As SqlException
                                 If ex.Errors.Count > 0 Then
                                     Select Case ex.Errors.Item(0).Number
-                                        Case 25016
+                                        Case 2601, 2627
                                             FrmP.Close()
                                             MsgBox("You have got a duplicate entry in your import file at line " & count.ToString & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Import INSERT error!")
                                         Case Else
@@ -234,14 +234,13 @@ Module Import
             Return False
         End If
 
-        ' Existing rows are removed before the file is read, so rows inserted before a stop are
-        ' all that remain.
-        If Not ClearTable("Locations") Then
-            Return False
-        End If
-
         Try
             Content = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
+            ' Existing rows are removed once the file has been read, so an unreadable file leaves
+            ' them in place, and rows inserted before a stop are all that remain.
+            If Not ClearTable("Locations") Then
+                Return False
+            End If
             s = Split(Content.Replace(vbCr, ""), vbLf)
 
             If s.Length = 0 Then
@@ -317,15 +316,15 @@ Module Import
                         Try
                             Select Case config.ServerType
                                 Case Common.ServerTypes.SQLCE
-                                    Dim cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
-                                    AddParameters(cm, Values)
-                                    cm.ExecuteNonQuery()
-                                    cm.Dispose()
+                                    Using cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
+                                        AddParameters(cm, Values)
+                                        cm.ExecuteNonQuery()
+                                    End Using
                                 Case Common.ServerTypes.DBENGINE
-                                    Dim cm As New SqlCommand(Q, DBStuff.cn_SQL)
-                                    AddParameters(cm, Values)
-                                    cm.ExecuteNonQuery()
-                                    cm.Dispose()
+                                    Using cm As New SqlCommand(Q, DBStuff.cn_SQL)
+                                        AddParameters(cm, Values)
+                                        cm.ExecuteNonQuery()
+                                    End Using
                             End Select
                             added += 1
                         Catch ex As SqlCeException
@@ -345,7 +344,7 @@ Module Import
                         Catch ex As SqlException
                             If ex.Errors.Count > 0 Then
                                 Select Case ex.Errors.Item(0).Number
-                                    Case 25016
+                                    Case 2601, 2627
                                         FrmP.Close()
                                         MsgBox("You have got a duplicate entry in your import file at line " & count.ToString & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Import INSERT error!")
                                     Case Else
@@ -407,14 +406,13 @@ Module Import
             Return False
         End If
 
-        ' Existing rows are removed before the file is read, so rows inserted before a stop are
-        ' all that remain.
-        If Not ClearTable("Routes") Then
-            Return False
-        End If
-
         Try
             Content = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
+            ' Existing rows are removed once the file has been read, so an unreadable file leaves
+            ' them in place, and rows inserted before a stop are all that remain.
+            If Not ClearTable("Routes") Then
+                Return False
+            End If
             s = Split(Content.Replace(vbCr, ""), vbLf)
 
             If s.Length = 0 Then
@@ -477,15 +475,15 @@ Module Import
                             Try
                                 Select Case config.ServerType
                                     Case Common.ServerTypes.SQLCE
-                                        Dim cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
-                                        AddParameters(cm, Values)
-                                        cm.ExecuteNonQuery()
-                                        cm.Dispose()
+                                        Using cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
+                                            AddParameters(cm, Values)
+                                            cm.ExecuteNonQuery()
+                                        End Using
                                     Case Common.ServerTypes.DBENGINE
-                                        Dim cm As New SqlCommand(Q, DBStuff.cn_SQL)
-                                        AddParameters(cm, Values)
-                                        cm.ExecuteNonQuery()
-                                        cm.Dispose()
+                                        Using cm As New SqlCommand(Q, DBStuff.cn_SQL)
+                                            AddParameters(cm, Values)
+                                            cm.ExecuteNonQuery()
+                                        End Using
                                 End Select
                             Catch ex As SqlCeException
                                 If ex.Errors.Count > 0 Then
@@ -507,7 +505,7 @@ Module Import
                             Catch ex As SqlException
                                 If ex.Errors.Count > 0 Then
                                     Select Case ex.Errors.Item(0).Number
-                                        Case 25016
+                                        Case 2601, 2627
                                             FrmP.Close()
                                             MsgBox("You have got a duplicate entry in your import file at line " & count.ToString & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Import INSERT error!")
                                             added -= 1
@@ -571,14 +569,13 @@ Module Import
             Return False
         End If
 
-        ' Existing rows are removed before the file is read, so rows inserted before a stop are
-        ' all that remain.
-        If Not ClearTable("Status") Then
-            Return False
-        End If
-
         Try
             Content = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
+            ' Existing rows are removed once the file has been read, so an unreadable file leaves
+            ' them in place, and rows inserted before a stop are all that remain.
+            If Not ClearTable("Status") Then
+                Return False
+            End If
             s = Split(Content.Replace(vbCr, ""), vbLf)
 
             If s.Length = 0 Then
@@ -625,15 +622,15 @@ Module Import
                         Try
                             Select Case config.ServerType
                                 Case Common.ServerTypes.SQLCE
-                                    Dim cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
-                                    AddParameters(cm, Values)
-                                    cm.ExecuteNonQuery()
-                                    cm.Dispose()
+                                    Using cm As New SqlCeCommand(Q, DBStuff.cn_SQLCE)
+                                        AddParameters(cm, Values)
+                                        cm.ExecuteNonQuery()
+                                    End Using
                                 Case Common.ServerTypes.DBENGINE
-                                    Dim cm As New SqlCommand(Q, DBStuff.cn_SQL)
-                                    AddParameters(cm, Values)
-                                    cm.ExecuteNonQuery()
-                                    cm.Dispose()
+                                    Using cm As New SqlCommand(Q, DBStuff.cn_SQL)
+                                        AddParameters(cm, Values)
+                                        cm.ExecuteNonQuery()
+                                    End Using
                             End Select
                             added += 1
                         Catch ex As SqlCeException
@@ -653,7 +650,7 @@ Module Import
                         Catch ex As SqlException
                             If ex.Errors.Count > 0 Then
                                 Select Case ex.Errors.Item(0).Number
-                                    Case 25016
+                                    Case 2601, 2627
                                         FrmP.Close()
                                         MsgBox("You have got a duplicate entry in your import file at line " & count.ToString & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Import INSERT error!")
                                     Case Else

@@ -211,7 +211,7 @@ Module VALVONIAComms
                             .Message = "Unable to set operation mode!"
                             GoTo closedown
                         End If
-                        rc = csp2.GetParam(4, i_mode, 1)
+                        rc = csp2.SetParam(4, i_mode, 1)
                     Loop
 
                     'Read all the data on the VALVONIA

@@ -179,13 +179,14 @@ Public Class frmAddEditTransactions
         btnOk.Enabled = CheckEntry()
     End Sub
     ''' <summary>
-    ''' Any change to a picker's value marks it as set, including values assigned from code.
+    ''' Any change to a picker's value marks it as set, including values assigned from code, and so
+    ''' does a click on it, as picking the date it already holds changes no value.
     ''' </summary>
-    Private Sub dtpStartDate_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpStartDate.ValueChanged
+    Private Sub dtpStartDate_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpStartDate.ValueChanged, dtpStartDate.MouseDown
         dtpStartDate.CustomFormat = CustomDateFormatString
         btnOk.Enabled = CheckEntry()
     End Sub
-    Private Sub dtpFinishDate_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpFinishDate.ValueChanged
+    Private Sub dtpFinishDate_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpFinishDate.ValueChanged, dtpFinishDate.MouseDown
         dtpFinishDate.CustomFormat = CustomDateFormatString
         btnOk.Enabled = CheckEntry()
     End Sub

@@ -32,6 +32,7 @@ Public Class frmClearTransactions
 
         If (Not DBStuff.OpenDB) Then
             Me.Close()
+            Exit Sub
         End If
 
         ' Populate the transaction data information
@@ -224,13 +225,14 @@ Public Class frmClearTransactions
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub dtpStartDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpStartDate.ValueChanged
-        ' Picking a value swaps the blank format for the real one, which marks the date as set.
+    Private Sub dtpStartDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpStartDate.ValueChanged, dtpStartDate.MouseDown
+        ' Picking a value swaps the blank format for the real one, which marks the date as set. A
+        ' click does the same, as picking the date the picker already holds changes no value.
         dtpStartDate.CustomFormat = Me.CustomDateFormatString
         btnOK.Enabled = CheckEntry()
     End Sub
 
-    Private Sub dtpFinishDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFinishDate.ValueChanged
+    Private Sub dtpFinishDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFinishDate.ValueChanged, dtpFinishDate.MouseDown
         dtpFinishDate.CustomFormat = Me.CustomDateFormatString
         btnOK.Enabled = CheckEntry()
     End Sub

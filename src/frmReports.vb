@@ -176,6 +176,7 @@ Public Class frmReports
                     ' The line sits at the vertical middle of the item; with the 1-pixel height
                     ' from MeasureItem, this is its only row.
                     e.Graphics.DrawLine(Pens.LightGray, 0, (e.Bounds.Height \ 2) + e.Bounds.Top, e.Bounds.Width, (e.Bounds.Height \ 2) + e.Bounds.Top)
+                    lineFont.Dispose()
                 Case Else
                     ' Draw the text.
                     Dim txt As New Font("Arial", 8, FontStyle.Bold)
@@ -184,6 +185,7 @@ Public Class frmReports
                     ' the top.
                     e.Graphics.DrawString(cbReportType.Items(e.Index).ToString, txt, br, 2, _
                                           ((e.Bounds.Height - cbReportType.Font.Height) \ 2) + e.Bounds.Top)
+                    txt.Dispose()
             End Select
         End With
     End Sub
@@ -216,8 +218,8 @@ Public Class frmReports
             Case ReportTypes.SEPERATOR1, ReportTypes.SEPERATOR2, ReportTypes.SEPERATOR3
                 Dim previous As Boolean
                 Try
-                    ' Direction is judged against previous_report_type, which is written only when
-                    ' a separator is skipped and starts at -1. Setting SelectedIndex below raises
+                    ' Direction is judged against previous_report_type, the item chosen last, which
+                    ' starts at -1. Setting SelectedIndex below raises
                     ' this event again, and that nested call configures the controls for the real
                     ' item.
                     previous = IIf(cbReportType.SelectedIndex >= previous_report_type, True, False)
@@ -508,6 +510,7 @@ Public Class frmReports
                 cbExcludeWeekends.Visible = False
                 cbExcludeWeekends.Enabled = False
         End Select
+        previous_report_type = cbReportType.SelectedIndex
     End Sub
 
     ''' <summary>
@@ -1408,6 +1411,7 @@ Public Class frmReports
                         ' The day-by-day fill-in needs both ends of the range. This leaves before
                         ' any query runs, and the Using block still disposes the viewer form.
                         If Not dtpStart.Checked Or Not dtpEnd.Checked Then
+                            Hourglass(False)
                             MsgBox("You MUST specify a start & finish date range to run this report!", MsgBoxStyle.Exclamation, "Report Error")
                             Exit Sub
                         End If

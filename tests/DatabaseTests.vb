@@ -16,6 +16,12 @@ Public Class DatabaseTests
         Assert.Equal("Gate,", Rows("SELECT AF4 FROM Locations ORDER BY LocationCode"))
         Assert.Equal("L2,L1", Rows("SELECT LocationCode FROM Routes ORDER BY RouteOrder"))
         Assert.Equal("OK", Rows("SELECT StatusCode FROM Status"))
+
+        Dim locked As FileInfo = TextFile("OP3,Cy")
+        Using lock As New FileStream(locked.FullName, FileMode.Open, FileAccess.ReadWrite, FileShare.None), boxes As New MsgBoxAnswers
+            Assert.False(ImportOperators(locked))
+        End Using
+        Assert.Equal("OP1,OP2", Rows("SELECT OPID FROM XLink ORDER BY OPID"))
     End Sub
 
     <Fact>
@@ -94,8 +100,18 @@ Public Class DatabaseTests
             Assert.Equal("0h 5m 30s", frm.dgGrid.Rows(0).Cells("Elapsed").Value)
             frm.dgGrid.Rows(0).Selected = True
             Raise(frm, "btnDelete_Click")
+            ' A click on the date picker that leaves its date as it was.
+            Using New WhenShown(Of frmAddEditTransactions)(Sub(f)
+                                                               f.tbLocationCode.Text = "L2"
+                                                               f.dtpStartTime.Value = #12/1/2026 10:00:00 AM#
+                                                               ClickOn(f.dtpStartDate)
+                                                               Assert.True(f.btnOk.Enabled)
+                                                               Raise(f, "btnOk_Click")
+                                                           End Sub)
+                Raise(frm, "btnAddNew_Click")
+            End Using
         End Using
-        Assert.Equal("", Rows("SELECT Reference FROM Transactions"))
+        Assert.Equal(Today.ToString("yyyy-MM-dd"), Rows("SELECT date(StartDTS) FROM Transactions"))
     End Sub
 
     <Fact>
@@ -148,8 +164,8 @@ Public Class DatabaseTests
             End Using
             Using frm As New frmClearRoutes
                 frm.Show()
-                frm.cbRoute.Text = "R1"
-                frm.cbLocation.Text = "L2"
+                frm.cbRoute.Text = "R1*"
+                frm.cbLocation.Text = "L2*"
                 Raise(frm, "btnOK_Click")
             End Using
             Using frm As New frmClearTransactions
@@ -165,6 +181,17 @@ Public Class DatabaseTests
         Assert.Equal("B", Rows("SELECT OPID FROM XLink"))
         Assert.Equal("L2,M1", Rows("SELECT LocationCode FROM Locations ORDER BY LocationCode"))
         Assert.Equal("L1,L1", Rows("SELECT LocationCode FROM Routes ORDER BY RouteCode"))
+        Assert.Equal("2,3", Rows("SELECT [IDX] FROM Transactions ORDER BY [IDX]"))
+
+        ' From midnight of the date the picker already holds, today.
+        Sql("INSERT INTO Transactions ([IDX],LocationCode,StartDTS) VALUES ('4','L1','" & Today.ToString("yyyy-MM-dd") & " 08:00:00')")
+        Using frm As New frmClearTransactions, boxes As New MsgBoxAnswers
+            frm.Show()
+            ClickOn(frm.dtpStartDate)
+            frm.dtpStartTime.Value = #12/1/2026#
+            Assert.True(frm.btnOK.Enabled)
+            Raise(frm, "btnOK_Click")
+        End Using
         Assert.Equal("2,3", Rows("SELECT [IDX] FROM Transactions ORDER BY [IDX]"))
     End Sub
 

@@ -73,6 +73,11 @@ Public Module TestHelpers
         target.GetType.GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {target, EventArgs.Empty})
     End Sub
 
+    ''' <summary>A control's MouseDown, as a left click on it raises it.</summary>
+    Public Sub ClickOn(target As Control)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+    End Sub
+
     ''' <summary>
     ''' A clean work folder and default settings, as on a first start. The program is started
     ''' once, so its own licence read puts the tests behind the licence check: none, so DEMO.
