@@ -198,7 +198,7 @@ Module Import
                 ' count covers every line read except blank ones. Example: lines "A,B", "C", "D,E"
                 ' plus a trailing newline make four lines; the blank one is dropped, giving "2 of
                 ' 3 records inserted." and "1 of 3 records skipped."
-                MsgBox("Operator import complete." + vbCrLf + vbCrLf + ((added.ToString & " of " & CStr(count) & " record" + CStr(IIf(count = 1, "", "s")) + " inserted.") + vbCrLf + CStr(IIf(skipped <> 0, (skipped.ToString & " of " & CStr(count) & " record" & CStr(IIf(count = 1, "", "s")) & " skipped."), ""))), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
+                MsgBox("Operator import complete." & vbCrLf & vbCrLf & added.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " inserted." & vbCrLf & IIf(skipped <> 0, skipped.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " skipped.", ""), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
                 ' Saved after any loop exit, including an abort or an insert failure.
                 config.OperatorPath = fi.FullName
                 WriteINIfile()
@@ -373,7 +373,7 @@ Module Import
                 FrmP.Close()
                 FrmP.Dispose()
                 ' Same counting as the operator summary: blank lines are excluded from count.
-                MsgBox("Location import complete." + vbCrLf + vbCrLf + ((added.ToString & " of " & CStr(count) & " record" + CStr(IIf(count = 1, "", "s")) + " inserted.") + vbCrLf + CStr(IIf(skipped <> 0, (skipped.ToString & " of " & CStr(count) & " record" & CStr(IIf(count = 1, "", "s")) & " skipped."), ""))), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
+                MsgBox("Location import complete." & vbCrLf & vbCrLf & added.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " inserted." & vbCrLf & IIf(skipped <> 0, skipped.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " skipped.", ""), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
                 config.LocationPath = fi.FullName
                 WriteINIfile()
             End Using
@@ -538,7 +538,7 @@ Module Import
                 FrmP.Close()
                 FrmP.Dispose()
                 ' Here added and count are route lines, not inserted rows.
-                MsgBox("Routes import complete." + vbCrLf + vbCrLf + ((added.ToString & " of " & CStr(count) & " record" + CStr(IIf(count = 1, "", "s")) + " inserted.") + vbCrLf + CStr(IIf(skipped <> 0, (skipped.ToString & " of " & CStr(count) & " record" & CStr(IIf(count = 1, "", "s")) & " skipped."), ""))), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
+                MsgBox("Routes import complete." & vbCrLf & vbCrLf & added.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " inserted." & vbCrLf & IIf(skipped <> 0, skipped.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " skipped.", ""), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
                 config.RoutePath = fi.FullName
                 WriteINIfile()
             End Using
@@ -678,7 +678,7 @@ Module Import
                 Next
                 FrmP.Close()
                 FrmP.Dispose()
-                MsgBox("Status import complete." + vbCrLf + vbCrLf + ((added.ToString & " of " & CStr(count) & " record" + CStr(IIf(count = 1, "", "s")) + " inserted.") + vbCrLf + CStr(IIf(skipped <> 0, (skipped.ToString & " of " & CStr(count) & " record" & CStr(IIf(count = 1, "", "s")) & " skipped."), ""))), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
+                MsgBox("Status import complete." & vbCrLf & vbCrLf & added.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " inserted." & vbCrLf & IIf(skipped <> 0, skipped.ToString & " of " & count & " record" & IIf(count = 1, "", "s") & " skipped.", ""), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Import result")
                 ' Saved after any loop exit, including an abort or an insert failure.
                 config.StatusPath = fi.FullName
                 WriteINIfile()

@@ -47,52 +47,52 @@ Module VALVONIAComms
         ' Error".
         On Error Resume Next
 
-        If CInt(ErrNum) = STATUS_OK Then
+        If ErrNum = STATUS_OK Then
             VALVONIAErrNum2Str = "OK"
             Exit Function
         End If
 
-        If CInt(ErrNum) = COMMUNICATIONS_ERROR Then
+        If ErrNum = COMMUNICATIONS_ERROR Then
             VALVONIAErrNum2Str = "Communications Error"
             Exit Function
         End If
 
-        If CInt(ErrNum) = BAD_PARAM Then
+        If ErrNum = BAD_PARAM Then
             VALVONIAErrNum2Str = "Bad Parameter"
             Exit Function
         End If
 
-        If CInt(ErrNum) = SETUP_ERROR Then
+        If ErrNum = SETUP_ERROR Then
             VALVONIAErrNum2Str = "Setup Error"
             Exit Function
         End If
 
-        If CInt(ErrNum) = INVALID_COMMAND_NUMBER Then
+        If ErrNum = INVALID_COMMAND_NUMBER Then
             VALVONIAErrNum2Str = "Invalid Command Number"
             Exit Function
         End If
 
-        If CInt(ErrNum) = COMMAND_LRC_ERROR Then
+        If ErrNum = COMMAND_LRC_ERROR Then
             VALVONIAErrNum2Str = "Command LRC Error"
             Exit Function
         End If
 
-        If CInt(ErrNum) = RECEIVED_CHARACTER_ERROR Then
+        If ErrNum = RECEIVED_CHARACTER_ERROR Then
             VALVONIAErrNum2Str = "Received Character Error"
             Exit Function
         End If
 
-        If CInt(ErrNum) = GENERAL_ERROR Then
+        If ErrNum = GENERAL_ERROR Then
             VALVONIAErrNum2Str = "General Error"
             Exit Function
         End If
 
-        If CInt(ErrNum) = FILE_NOT_FOUND Then
+        If ErrNum = FILE_NOT_FOUND Then
             VALVONIAErrNum2Str = "File Not Found"
             Exit Function
         End If
 
-        If CInt(ErrNum) = ACCESS_DENIED Then
+        If ErrNum = ACCESS_DENIED Then
             VALVONIAErrNum2Str = "Access Denied"
             Exit Function
         End If
@@ -139,7 +139,7 @@ Module VALVONIAComms
 
             With frm
                 .Message = "Connecting to VALVONIA..."
-                If CInt(csp2.Init(Config.VALVONIA_USB_COMport)) = STATUS_OK Then
+                If csp2.Init(Config.VALVONIA_USB_COMport) = STATUS_OK Then
                     If CommsAbort Then GoTo closedown
 
                     ' Vital to wake device
@@ -502,7 +502,7 @@ Module VALVONIAComms
 
                             ' The count is of output lines written, not of scans read. A single
                             ' scan can produce zero, one or two lines.
-                            .Message = CStr(no_rec_dl & " record") & IIf(no_rec_dl <> 1, "s", "") & " downloaded"
+                            .Message = no_rec_dl & " record" & IIf(no_rec_dl <> 1, "s", "") & " downloaded"
 
                             'store data to disk
                             If Not My.Computer.FileSystem.DirectoryExists(workpath & "\HISTORY") Then
@@ -512,7 +512,6 @@ Module VALVONIAComms
                             ' only that write.
                             Err.Clear()
                             file_name = "VALVONIA_" & strStamp & ".txt"
-                            Err.Clear()
                             My.Computer.FileSystem.WriteAllText(workpath & "\HISTORY\" & file_name, strData, False)
                             If Err.Number <> 0 Then
                                 MsgBox("Cannot store downloaded data to local disk!" & vbCrLf & vbCrLf & _
@@ -872,7 +871,7 @@ closedown:
             End If
 
             ' Same counting rule as the download: output lines written, not input lines read.
-            frm.Message = CStr(no_records & " record") & IIf(no_records <> 1, "s", "") & " processed"
+            frm.Message = no_records & " record" & IIf(no_records <> 1, "s", "") & " processed"
 
             'store formatted data back to disk
             Try
