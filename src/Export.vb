@@ -51,8 +51,7 @@ Module Export
             ' Read in the data table
             If Not OpenDB() Then
                 Common.Hourglass(False)
-                ' Nothing converts to False for this Boolean result.
-                Return Nothing
+                Return False
             End If
 
             ' This column order is the order written to every output format.
@@ -248,7 +247,7 @@ Module Export
                         End With
                     Finally
                         If xlPkg IsNot Nothing Then
-                            DirectCast(xlPkg, IDisposable).Dispose()
+                            xlPkg.Dispose()
                         End If
                     End Try
                     Common.Hourglass(False)

@@ -205,12 +205,12 @@ Public Class frmClearTransactions
         If (SQLWhere.Length > 0) Then
             SQLStr = SQLStr & " WHERE " & SQLWhere
         Else
-            If (MsgBox("Setting no criteria will DELETE ALL TRANSACTIONS!", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), "Confirm DELETE") = MsgBoxResult.No) Then
+            If (MsgBox("Setting no criteria will DELETE ALL TRANSACTIONS!", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, "Confirm DELETE") = MsgBoxResult.No) Then
                 ' Answering No here or below leaves the dialog open with nothing deleted.
                 Exit Sub
             End If
 
-            If (MsgBox("Continuing will clear ALL transactions from the database." & vbCrLf & vbCrLf & "Are you absolutely sure ?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), "Clear ALL Transactions") = MsgBoxResult.No) Then
+            If (MsgBox("Continuing will clear ALL transactions from the database." & vbCrLf & vbCrLf & "Are you absolutely sure ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Clear ALL Transactions") = MsgBoxResult.No) Then
                 Exit Sub
             End If
         End If
@@ -279,7 +279,7 @@ Public Class frmClearTransactions
         Dim EndTime As Boolean = False
 
         If mask Then
-            Return Nothing
+            Return False
         End If
 
         If Me.dtpStartDate.CustomFormat = Me.CustomDateFormatString Then StartDate = True
