@@ -1200,16 +1200,16 @@ Public Class frmReports
                                 da.Dispose()
                         End Select
 
-                        For Each Location As DataRow In dsOperators.Tables("Operators").Rows
-                            tv.RowFilter = "OPID = '" & Location("OPID").ToString & "'"
+                        For Each OPID As DataRow In dsOperators.Tables("Operators").Rows
+                            tv.RowFilter = "OPID = '" & OPID("OPID").ToString & "'"
                             If tv.Count = 0 Then
                                 'Add blank row
                                 Dim row As DataRow = dsTransactions.Tables("Transactions").NewRow
                                 row("Reference") = DBNull.Value
-                                row("OPID") = Location("OPID")
-                                row("Name") = Location("Name")
+                                row("OPID") = OPID("OPID")
+                                row("Name") = OPID("Name")
                                 row("SerialNo") = DBNull.Value
-                                row("Team") = Location("Team")
+                                row("Team") = OPID("Team")
                                 row("LocationCode") = DBNull.Value
                                 row("Description") = DBNull.Value
                                 row("StatusCode") = DBNull.Value
@@ -1985,10 +1985,7 @@ Public Class frmReports
         ' Ignore value changes made by CleanStart, which sets the Checked state itself.
         If cs Then Exit Sub
 
-        ' 9 is the position of ATTENDANCE_BY_ROUTE in ReportTypes and in the cbReportType item
-        ' list. If either order changes, this number must change too, or the date boxes will be
-        ' forced on for a different report.
-        If cbReportType.SelectedIndex = 9 Then
+        If cbReportType.SelectedIndex = ReportTypes.ATTENDANCE_BY_ROUTE Then
             dtpStart.Checked = True
             dtpEnd.Checked = True
         End If
