@@ -41,7 +41,7 @@ Public Module Common
     Public ProcessingAbort As Boolean = False
 
     ''' <summary>
-    ''' The work folder: CommonApplicationData\CompanyName\AssemblyName, as VALVONIAComms builds it.
+    ''' The work folder: CommonApplicationData\CompanyName\AssemblyName.
     ''' </summary>
     Public Function WorkPath() As String
         Return Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\" & My.Application.Info.CompanyName.ToString & "\" & My.Application.Info.AssemblyName.ToString

@@ -123,7 +123,7 @@ Module VALVONIAComms
 
         CreateFileWorkspace()
 
-        workpath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\" & My.Application.Info.CompanyName.ToString & "\" & My.Application.Info.AssemblyName.ToString
+        workpath = Common.WorkPath()
 
         itb = 0
 
@@ -580,7 +580,7 @@ closedown:
 
         Try
 
-            Dim workpath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).ToString & "\" & My.Application.Info.CompanyName.ToString & "\" & My.Application.Info.AssemblyName.ToString
+            Dim workpath As String = Common.WorkPath()
             Dim data_raw As String = ""
             Dim data_formatted As String = ""
             Dim strStamp As String

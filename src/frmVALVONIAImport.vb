@@ -43,8 +43,7 @@ Public Class frmVALVONIAImport
     End Sub
 
     Private Sub frmImport_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        Dim pairedfilepath As String = Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData).ToString() &
-            "\" & My.Application.Info.CompanyName.ToString() & "\" & My.Application.Info.AssemblyName.ToString()
+        Dim pairedfilepath As String = Common.WorkPath()
         If filename.Length > 0 Then
             If VALVONIAComms.VALVONIA_PairData(Me, filename, pairedfilepath & "\DATA.PAIRED") Then
                 If (DBStuff.VALVONIA_ProcessDownloadedData(Me, pairedfilepath & "\DATA.PAIRED")) Then
